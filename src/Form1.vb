@@ -172,14 +172,11 @@ DoNotRepair:
             s = ts.ToString("ss")
             Dim frametime_default As Double = (1000 / CDbl(Label1.Text))
 
-            Dim modify2 As Double = 0
-            If CheckBox1.Checked Then modify2 = frametime_default
-
             ' "fffffff" is the second's fraction in ten-millionths, so dividing by 10000 gives
             ' milliseconds. Mod binds after the division. Example at 25 fps (40 ms per frame): 480
-            ' ms plus 40 with CheckBox1 is 520, and 520 / 40 is frame 13. Unchecked it is frame
-            ' 12.
-            d = Fix(CDbl(ts.ToString("fffffff")) / 10000 + modify2) / frametime_default Mod CDbl(Label1.Text)
+            ' ms is frame 12. The summed durations already hold each event's extra frame of the +1
+            ' model, so none is added here.
+            d = Fix(CDbl(ts.ToString("fffffff")) / 10000) / frametime_default Mod CDbl(Label1.Text)
             ' Storing into an Integer rounds, so a result like 24.6 at 25 fps becomes 25, and that
             ' shows as 00.
             If d = CDbl(Label1.Text) Then d = 0
@@ -323,7 +320,9 @@ DoNotRepair:
         If CInt(Mid(TimecodeOUT, 10, 2)) <> 0 Then f2 = CInt(Mid(TimecodeOUT, 10, 2)) * (1000 / FPS)
 
         Dim Total2 As Double = h2 + m2 + s2 + f2
-        Dim finalresult As Double = Total2 - Total
+        ' The duration is counted in whole frames, the extra frame included, before the split into
+        ' hh:mm:ss:ff, so that a full second carries into the seconds.
+        Dim finalresult As Double = Math.Round((Total2 - Total) / (1000 / FPS) + If(Add1Frame, 1, 0)) * (1000 / FPS)
 
         Dim h8 As Integer = 0
         Dim m8 As Integer = 0
@@ -338,10 +337,7 @@ DoNotRepair:
         Dim frametime_default As Double = (1000 / FPS) * 1
 
 
-        Dim modify2 As Double = 0
-        If Add1Frame Then modify2 = frametime_default
-
-        d8 = Fix(CDbl(ts.ToString("fffffff")) / 10000 + modify2) / frametime_default Mod FPS
+        d8 = Fix(CDbl(ts.ToString("fffffff")) / 10000) / frametime_default Mod FPS
         If d8 = FPS Then d8 = 0
         Return Format(h8, "00") & ":" & Format(m8, "00") & ":" & Format(s8, "00") & ":" & Format(d8, "00")
 
