@@ -114,7 +114,7 @@ DoNotRepair:
                     If Mid(Linez, 19, Linez.Length - 1).TrimEnd(" "c) <> "" Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text = Mid(Linez, 19, Linez.Length - 1).TrimEnd(" "c)
                 ElseIf Linez.StartsWith("*TO CLIP NAME:") Then
                     If FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text <> Nothing Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text += " / "
-                    If Mid(Linez, 17, Linez.Length - 1).TrimEnd(" "c) <> "" Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text = Mid(Linez, 17, Linez.Length - 1).TrimEnd(" "c)
+                    If Mid(Linez, 17, Linez.Length - 1).TrimEnd(" "c) <> "" Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text += Mid(Linez, 17, Linez.Length - 1).TrimEnd(" "c)
                 ElseIf Linez.StartsWith("*SOURCE FILE:") Then
                     If FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text <> Nothing Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text += " / "
                     If Mid(Linez, 15, Linez.Length - 1).TrimEnd(" "c) <> "" Then FullList.Items(FullList.Items.Count - 1).SubItems.Item(1).Text += Mid(Linez, 15, Linez.Length - 1).TrimEnd(" "c)
@@ -360,7 +360,7 @@ DoNotRepair:
         ' Checked means the full list is shown, so the export follows the visible list.
         If ShortLongList.Checked Then
             If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-                Dim sb As String = "ID;Clip Name;Track;Type;Source IN;Source OUT;PGM IN;PGM OUT;TRACK" & vbNewLine
+                Dim sb As String = "ID;Clip Name;Track;Type;Source IN;Source OUT;PGM IN;PGM OUT;DUR" & vbNewLine
                 For Each item As ListViewItem In FullList.Items
                     sb = sb & item.SubItems(0).Text & ";" & item.SubItems(1).Text & ";" & item.SubItems(2).Text & ";" & item.SubItems(3).Text & ";" & item.SubItems(4).Text & ";" & item.SubItems(5).Text & ";" & item.SubItems(6).Text & ";" & item.SubItems(7).Text & ";" & item.SubItems(8).Text & vbNewLine
                 Next
@@ -422,9 +422,8 @@ DoNotRepair:
 
         ' List1_LANG 's value to 2D-array
         Dim i As Integer
-        ' The array holds 1001 rows, but the range written is 1000 rows by 9 columns. Only the
-        ' first 1000 rows reach the sheet, and more than 1001 rows overflow the array.
-        Dim tmp(1000, 9) As Object '  Long = 1000 lines, Short = 1000 lines
+        ' The array and the range written hold at least 1000 rows, and more when the list is longer.
+        Dim tmp(Math.Max(FullList.Items.Count, 1000), 9) As Object '  Long = 1000 lines or more, Short = 1000 lines or more
         For i = 0 To FullList.Items.Count - 1
             With FullList.Items(i)
                 tmp(i, 0) = .SubItems(0).Text
@@ -440,11 +439,11 @@ DoNotRepair:
         Next
 
         ' fill 2D-array to LANG sheet
-        xlWorkSheet.Range("A2").Resize(1000, 9).Value = tmp ' (1001 Lines, 9 "rows")
+        xlWorkSheet.Range("A2").Resize(Math.Max(FullList.Items.Count, 1000), 9).Value = tmp ' (1001 Lines or more, 9 "rows")
 
         ShortLongList.Checked = False ' Bugsave
 
-        Dim tmpShort(1000, 9) As Object '  Long = 1000 lines, Short = 1000 lines
+        Dim tmpShort(Math.Max(SmallList.Items.Count, 1000), 9) As Object '  Long = 1000 lines or more, Short = 1000 lines or more
         xlWorkSheet = xlWorkBook.Worksheets(1)
         ' Short_List1 's value to 2D-array
         For i = 0 To SmallList.Items.Count - 1
@@ -456,7 +455,7 @@ DoNotRepair:
             End With
         Next
 
-        xlWorkSheet.Range("A2").Resize(1000, 3).Value = tmpShort ' (1001 Lines, 3 "rows")
+        xlWorkSheet.Range("A2").Resize(Math.Max(SmallList.Items.Count, 1000), 3).Value = tmpShort ' (1001 Lines or more, 3 "rows")
 
 
         '' SAVE AS:

@@ -142,13 +142,14 @@ Public Class Form1Tests
     Public Sub CommentLinesNameTheClipAndOtherTracksKeepTheirs()
         Open({"000001  AX       V     C        00:00:01:00 00:00:02:24 01:00:00:00 01:00:01:24",
               "*FROM CLIP NAME:  A.mov",
+              "*TO CLIP NAME:  A_to.mov",
               "*SOURCE FILE: A_source.mov",
               "* (NULL)",
               "*LOC: 01:00:00:10 RED MARKER",
               "000002  AX       B     C        00:00:01:00 00:00:02:00 01:00:01:24 01:00:02:24",
               "*FROM CLIP NAME:  B.mov",
               "000003  AX       A2    C        00:00:01:00 00:00:02:00 01:00:02:24 01:00:03:24"})
-        Assert.Equal({"A.mov / A_source.mov / LOC: 01:00:00:10 RED MARKER", "AX"}, form.FullList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        Assert.Equal({"A.mov / A_to.mov / A_source.mov / LOC: 01:00:00:10 RED MARKER", "AX"}, form.FullList.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
     End Sub
 
     <Fact>
@@ -158,7 +159,7 @@ Public Class Form1Tests
         AnswerFile(csv)
         form.Button4.PerformClick()
         Dim lines = File.ReadAllLines(csv)
-        Assert.Equal("ID;Clip Name;Track;Type;Source IN;Source OUT;PGM IN;PGM OUT;TRACK", lines(0))
+        Assert.Equal("ID;Clip Name;Track;Type;Source IN;Source OUT;PGM IN;PGM OUT;DUR", lines(0))
         Assert.Equal(Rows(form.FullList), lines.Skip(1))
 
         form.ShortLongList.Checked = False
@@ -175,7 +176,8 @@ Public Class Form1Tests
         ' Form1 opens the template beside the program it runs in, here the test host.
         Dim template = Path.Combine(Application.StartupPath, "List_PRESET.xls")
         If Not File.Exists(template) Then File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "List_PRESET.xls"), template)
-        Open(Sample)
+        ' A thousand more events, each with its own clip, so that both lists pass 1000 rows.
+        Open(Sample.Concat(Enumerable.Range(6, 1000).SelectMany(Function(n) {$"{n:000000}  AX       A1    C        00:00:00:00 00:00:01:00 02:00:00:00 02:00:01:00", $"*FROM CLIP NAME:  Take{n}.wav"})).ToArray())
         Answer(Sub(dialog) dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "No").PerformClick())
         form.Button5.PerformClick()
         Dim saved = Directory.GetFiles(folder, "cut_v1__*_Lists.xls").Single()
@@ -186,12 +188,14 @@ Public Class Form1Tests
             Assert.StartsWith("Stand vom: ", shortSheet.Footer.Center)
             Assert.Equal("Clip Name", shortSheet.GetRow(0).GetCell(0).StringCellValue)
             Assert.Equal({"Interview_A.mov", "00:00:03:07", "2"}, shortSheet.GetRow(1).Cells.Select(Function(c) c.StringCellValue))
-            Assert.Equal(3, shortSheet.LastRowNum)
+            Assert.Equal(Rows(form.SmallList).Last(), String.Join(";", shortSheet.GetRow(1003).Cells.Select(Function(c) c.StringCellValue)))
+            Assert.Equal(1003, shortSheet.LastRowNum)
             Dim fullSheet = book.GetSheetAt(1)
             Assert.Equal("cut.v1 @25FPS (LANG)", fullSheet.Header.Center)
             Assert.Equal("DUR", fullSheet.GetRow(0).GetCell(8).StringCellValue)
             Assert.Equal(Rows(form.FullList)(3), String.Join(";", fullSheet.GetRow(4).Cells.Select(Function(c) c.StringCellValue)))
-            Assert.Equal(4, fullSheet.LastRowNum)
+            Assert.Equal(Rows(form.FullList).Last(), String.Join(";", fullSheet.GetRow(1004).Cells.Select(Function(c) c.StringCellValue)))
+            Assert.Equal(1004, fullSheet.LastRowNum)
         End Using
     End Sub
 
