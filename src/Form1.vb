@@ -41,18 +41,18 @@ Public Class Form1
                 ' skipped.
                 Try
                     ' All event fields sit at fixed offsets from four characters before "  C  ".
-                    ' Source IN starts at Faded+15 and Source OUT at Faded+27, so Faded+24 and
-                    ' Faded+36 are their two frame digits.
-                    Dim Faded As Integer = Lined.IndexOf("  C  ") - 4
-                    Dim val1 As Integer = Lined.Substring(Faded + 6 + 9 + 9, 2)
-                    Dim val2 As Integer = Lined.Substring(Faded + 6 + 9 + 11 + 1 + 9, 2)
+                    ' Source IN starts at TrackStart+15 and Source OUT at TrackStart+27, so
+                    ' TrackStart+24 and TrackStart+36 are their two frame digits.
+                    Dim TrackStart As Integer = Lined.IndexOf("  C  ") - 4
+                    Dim SourceInFF As Integer = Lined.Substring(TrackStart + 6 + 9 + 9, 2)
+                    Dim SourceOutFF As Integer = Lined.Substring(TrackStart + 6 + 9 + 11 + 1 + 9, 2)
 
-                    If val1 <> 0 Then
-                        If val1 > HighestFFValue Then HighestFFValue = val1
+                    If SourceInFF <> 0 Then
+                        If SourceInFF > HighestFFValue Then HighestFFValue = SourceInFF
                     End If
 
-                    If val2 <> 0 Then
-                        If val2 > HighestFFValue Then HighestFFValue = val2
+                    If SourceOutFF <> 0 Then
+                        If SourceOutFF > HighestFFValue Then HighestFFValue = SourceOutFF
                     End If
 
                 Catch ex As Exception
@@ -83,15 +83,15 @@ DoNotRepair:
             If Linez Like "??????* V     C*:*:*:*:*:*" Or Linez Like "??????* A#?   C*:*:*:*:*:*" Then
 
                 GottaSkip = False
-                Dim Faded As Integer = Linez.IndexOf("  C  ") - 4
+                Dim TrackStart As Integer = Linez.IndexOf("  C  ") - 4
                 newrow(0) = Linez.Substring(0, 6)
-                newrow(1) = Linez.Substring(8, Faded - 8).TrimEnd(" "c)
-                newrow(2) = Linez.Substring(Faded + 0, 6).TrimEnd(" "c) 'TRACK
-                newrow(3) = Linez.Substring(Faded + 6, 9).TrimEnd(" "c) 'TYPE
-                newrow(4) = Linez.Substring(Faded + 6 + 9, 1 + 10) 'SOURCE IN
-                newrow(5) = Linez.Substring(Faded + 6 + 9 + 11 + 1, 1 + 10) 'SOURCE OUT
-                newrow(6) = Linez.Substring(Faded + 6 + 9 + 11 + 11 + 2, 1 + 10) 'PGM IN
-                newrow(7) = Linez.Substring(Faded + 6 + 9 + 11 + 11 + 11 + 3, 1 + 10) 'PGM OUT
+                newrow(1) = Linez.Substring(8, TrackStart - 8).TrimEnd(" "c)
+                newrow(2) = Linez.Substring(TrackStart + 0, 6).TrimEnd(" "c) 'TRACK
+                newrow(3) = Linez.Substring(TrackStart + 6, 9).TrimEnd(" "c) 'TYPE
+                newrow(4) = Linez.Substring(TrackStart + 6 + 9, 1 + 10) 'SOURCE IN
+                newrow(5) = Linez.Substring(TrackStart + 6 + 9 + 11 + 1, 1 + 10) 'SOURCE OUT
+                newrow(6) = Linez.Substring(TrackStart + 6 + 9 + 11 + 11 + 2, 1 + 10) 'PGM IN
+                newrow(7) = Linez.Substring(TrackStart + 6 + 9 + 11 + 11 + 11 + 3, 1 + 10) 'PGM OUT
                 ' CheckState converts to Boolean: Checked is True and Unchecked is False.
                 newrow(8) = CalculateDuration(newrow(6), newrow(7), Label1.Text, CheckBox1.CheckState)
                 ' Only a zero duration skips an event. With the +1 model, IN = OUT still gives
