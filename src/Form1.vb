@@ -19,7 +19,7 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Icon = My.Resources.Logo
     End Sub
-    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If OFD1.ShowDialog = Windows.Forms.DialogResult.OK Then
             'IN RICHTIGE ANZEIGE VERWANDERLN
             FilenameEDL.Text = OFD1.FileName
@@ -272,7 +272,7 @@ DoNotRepair:
         FPS.DroppedDown = True
     End Sub
 
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FPS.SelectedIndexChanged
+    Private Sub FPS_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles FPS.SelectedIndexChanged
         ' Label1 holds the rate text that all duration math reads, so it must parse as a number.
         ' Changing the rate here does not rebuild the lists.
         Label1.Text = FPS.SelectedItem.ToString
@@ -342,7 +342,7 @@ DoNotRepair:
         Return Format(h8, "00") & ":" & Format(m8, "00") & ":" & Format(s8, "00") & ":" & Format(d8, "00")
 
     End Function
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ShortLongList.CheckedChanged
+    Private Sub ShortLongList_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ShortLongList.CheckedChanged
         If ShortLongList.Checked Then
             ShortLongList.Image = My.Resources.icon_DURTwin
             Me.ToolTip1.SetToolTip(ShortLongList, "Large list:" & Chr(13) & Chr(10) & "Shows every single audio entry of edl")
