@@ -254,7 +254,7 @@ DoNotRepair:
         If CheckBox1.Checked = True Then
             CheckBox1.Image = My.Resources.ico_inoutequals1
 
-            Me.ToolTip1.SetToolTip(CheckBox1, "TC Calculation Model +1:" & Chr(13) & Chr(10) & "if IN = OUT then DUR = 1f" & Chr(13) & Chr(10) & "Standard: TC +1")
+            Me.ToolTip1.SetToolTip(CheckBox1, "TC Calculation Model +1:" & vbCrLf & "if IN = OUT then DUR = 1f" & vbCrLf & "Standard: TC +1")
 
             ' The guard stops a change made while the lists are being rebuilt from starting a
             ' nested rebuild.
@@ -262,7 +262,7 @@ DoNotRepair:
         Else
             CheckBox1.Image = My.Resources.ico_inoutequals0
 
-            Me.ToolTip1.SetToolTip(CheckBox1, "TC Calculation Model +0:" & Chr(13) & Chr(10) & "if IN = OUT then DUR = 0f" & Chr(13) & Chr(10) & "Standard: TC +1")
+            Me.ToolTip1.SetToolTip(CheckBox1, "TC Calculation Model +0:" & vbCrLf & "if IN = OUT then DUR = 0f" & vbCrLf & "Standard: TC +1")
 
             If isRefreshing = False Then RefreshList()
         End If
@@ -284,7 +284,6 @@ DoNotRepair:
     ''' </summary>
     Function ReadWholeTextfile(ByVal TXTPath As String) As String
         Try
-            Dim Läufer As Integer = 0
             Dim Zeile As String = Nothing
             Dim SR As New StreamReader(TXTPath, System.Text.Encoding.UTF8, False)
             Do While SR.Peek <> -1
@@ -334,7 +333,7 @@ DoNotRepair:
         h8 = ts.ToString("hh")
         m8 = ts.ToString("mm")
         s8 = ts.ToString("ss")
-        Dim frametime_default As Double = (1000 / FPS) * 1
+        Dim frametime_default As Double = 1000 / FPS
 
 
         d8 = Fix(CDbl(ts.ToString("fffffff")) / 10000) / frametime_default Mod FPS
@@ -345,12 +344,12 @@ DoNotRepair:
     Private Sub ShortLongList_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ShortLongList.CheckedChanged
         If ShortLongList.Checked Then
             ShortLongList.Image = My.Resources.icon_DURTwin
-            Me.ToolTip1.SetToolTip(ShortLongList, "Large list:" & Chr(13) & Chr(10) & "Shows every single audio entry of edl")
+            Me.ToolTip1.SetToolTip(ShortLongList, "Large list:" & vbCrLf & "Shows every single audio entry of edl")
             FullList.Visible = True
             SmallList.Visible = False
         Else
             ShortLongList.Image = My.Resources.icon_DURMinus
-            Me.ToolTip1.SetToolTip(ShortLongList, "Small list:" & Chr(13) & Chr(10) & "Shows every clip name once and the total duration of use")
+            Me.ToolTip1.SetToolTip(ShortLongList, "Small list:" & vbCrLf & "Shows every clip name once and the total duration of use")
             SmallList.Visible = True
             FullList.Visible = False
         End If
